@@ -221,7 +221,7 @@ Partial Public Class Form1
         WV2 = New WebView2
         GroupBox_MainArea.SuspendLayout()
         CType(WV2, System.ComponentModel.ISupportInitialize).BeginInit()
-        GroupBox_MainArea.Controls.Add(WV2)
+        SplitContainer1.Panel1.Controls.Add(WV2)
 
         With WV2
             .AllowExternalDrop = True
@@ -231,10 +231,10 @@ Partial Public Class Form1
             .BackColor = System.Drawing.Color.White
             .CreationProperties = Nothing
             .DefaultBackgroundColor = System.Drawing.Color.White
-            .Location = New System.Drawing.Point(7, 6)
+            .Location = New System.Drawing.Point(4, 4)
             .Name = "WV2"
-            .Width = GroupBox_MainArea.Width - 12
-            .Height = GroupBox_MainArea.Height - 44
+            .Width = SplitContainer1.Panel1.ClientSize.Width - 8
+            .Height = SplitContainer1.Panel1.ClientSize.Height - 8
             .TabIndex = 76
             .ZoomFactor = 1.0R
         End With

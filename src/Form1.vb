@@ -234,6 +234,7 @@ Public Class Form1
             ' Output is cleared so the panel shows only this run.
             ExecuteScriptFunction("initInterpreter()")
             ReceivedText = ""
+            ReceivedTextChanged = True
             ' Turbo runs the whole program inside the script. Normal is paced by Timer2, whose
             ' first tick comes after its 100 ms interval, so the measured time includes that wait.
             If (rb_Turbo.Checked) Then

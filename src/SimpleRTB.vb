@@ -1,0 +1,4 @@
+' The output box under the editor.
+Public Class SimpleRTB
+    Inherits RichTextBox
+End Class
