@@ -104,6 +104,7 @@ Public Class JobTests
         Click(f.chk_Break)
         Assert.NotSame(answering, f.WV2)
         Assert.Same(f.SplitContainer1.Panel1, f.WV2.Parent)
+        WaitFor(Function() Js("toolboxXml.length > 0") = "true" AndAlso Blocks() = 4)
         Assert.True(WaitFor(Function() Js("toolboxXml.length > 0") = "true" AndAlso Blocks() = 4))
         Assert.Equal("RUN", f.chk_Run.Text)
     End Sub

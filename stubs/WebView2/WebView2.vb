@@ -130,7 +130,9 @@ Namespace Microsoft.Web.WebView2.WinForms
             Send("Runtime.enable")
             Send("Emulation.setFocusEmulationEnabled", New JObject From {{"enabled", True}})
             ApplyMetrics()
-            Await Send("Page.startScreencast", New JObject From {{"format", "png"}})
+            Send("Page.startScreencast", New JObject From {{"format", "png"}})
+            ' The first page must answer before the next navigation: navigating sooner can crash its renderer.
+            Await Send("Runtime.evaluate", New JObject From {{"expression", "document.readyState"}})
             _CoreWebView2 = New Core.CoreWebView2
             If _Source IsNot Nothing Then Source = _Source
         End Function
