@@ -99,6 +99,7 @@ Namespace Microsoft.Web.WebView2.WinForms
                 " --disable-component-update --disable-sync --no-first-run --allow-file-access-from-files about:blank") With {
                 .UseShellExecute = False, .RedirectStandardError = True, .RedirectStandardOutput = True}
             Browser = Process.Start(psi)
+            AddHandler AppDomain.CurrentDomain.ProcessExit, AddressOf EndBrowser
             Browser.BeginErrorReadLine()
             Browser.BeginOutputReadLine()
 
@@ -374,19 +375,25 @@ Namespace Microsoft.Web.WebView2.WinForms
             End If
         End Sub
 
-        ' Ends its Chromium: RestartWV2 relies on that to drop a page stuck in an endless loop.
+        ' Ends its Chromium: RestartWV2 relies on that to drop a page stuck in an endless loop. The end of the program
+        ' ends it too, as WebView2 does.
         Protected Overrides Sub Dispose(disposing As Boolean)
             If disposing Then
                 Outbox.CompleteAdding()
-                Try
-                    If Browser IsNot Nothing AndAlso Not Browser.HasExited Then Browser.Kill()
-                    If Browser IsNot Nothing Then Browser.WaitForExit(5000)
-                    If ProfileDir IsNot Nothing Then Directory.Delete(ProfileDir, True)
-                Catch
-                End Try
+                EndBrowser(Nothing, EventArgs.Empty)
+                RemoveHandler AppDomain.CurrentDomain.ProcessExit, AddressOf EndBrowser
                 If Socket IsNot Nothing Then Socket.Dispose()
             End If
             MyBase.Dispose(disposing)
+        End Sub
+
+        Private Sub EndBrowser(sender As Object, e As EventArgs)
+            Try
+                If Browser IsNot Nothing AndAlso Not Browser.HasExited Then Browser.Kill()
+                If Browser IsNot Nothing Then Browser.WaitForExit(5000)
+                If ProfileDir IsNot Nothing Then Directory.Delete(ProfileDir, True)
+            Catch
+            End Try
         End Sub
 
     End Class
