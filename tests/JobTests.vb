@@ -35,10 +35,12 @@ Public Class JobTests
     Public Sub Save_with_another_button_writes_the_page_program_to_the_current_file()
         Dim prog As String = Program("count.xml")
         StartPage("Program=" & prog)
-        Js("workspace.newBlock('text_print').initSvg()")
-        Assert.True(WaitFor(Function() BlocklyProgram.Contains("text_print") AndAlso BlocklyProgram.Contains("controls_repeat_ext")))
+        Assert.True(WaitFor(Function() Blocks() = 8 AndAlso BlocklyProgram.Contains("<block type=""variables_set"" id=")))
         Raise(f.chk_Save, "OnMouseDown", New MouseEventArgs(MouseButtons.Right, 1, 5, 5, 0))
         Assert.Equal(BlocklyProgram, File.ReadAllText(prog))
+        Js("workspace.clear()")
+        Load_Program(prog)
+        Assert.True(WaitFor(Function() Blocks() = 8))
     End Sub
 
     <Fact>
