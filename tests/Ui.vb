@@ -64,12 +64,11 @@ Public MustInherit Class Ui
     End Sub
 
     ' xdotool on the screen point (x, y) of control c; "wait" runs it to its end.
-    Protected Shared Function Xdo(c As Control, x As Integer, y As Integer, actions As String, Optional wait As Boolean = True) As Process
+    Protected Shared Sub Xdo(c As Control, x As Integer, y As Integer, actions As String, Optional wait As Boolean = True)
         Dim p As Point = c.PointToScreen(New Point(x, y))
         Dim run As Process = Process.Start(New ProcessStartInfo("xdotool", "mousemove " & p.X & " " & p.Y & " " & actions) With {.UseShellExecute = False})
         If wait Then run.WaitForExit()
-        Return run
-    End Function
+    End Sub
 
     Protected Function Output() As String
         Return f.PrintTextBox.Text.Replace(vbCr, "")
