@@ -211,10 +211,26 @@ Public Class JobTests
     End Sub
 
     <Fact>
-    Public Sub Help_names_the_Docs_folder_beside_the_exe_that_holds_the_help_page()
-        ' HELP hands this folder to the shell (Process.Start), which Mono cannot open on Linux.
-        Assert.True(File.Exists(Application.StartupPath & "\Docs\Help.html"))
-        Assert.Contains("<h1>NordaTia</h1>", File.ReadAllText(Application.StartupPath & "\Docs\Help.html"))
+    Public Sub Help_hands_the_Docs_folder_beside_the_exe_to_xdg_open()
+        Dim bin As String = Path.Combine(Path.GetTempPath(), "nordatia-bin")
+        Dim opened As String = Path.Combine(bin, "opened")
+        Directory.CreateDirectory(bin)
+        File.Delete(opened)
+        File.WriteAllText(Path.Combine(bin, "xdg-open"), "#!/bin/sh" & vbLf & "echo ""$1"" > " & opened & vbLf)
+        System.Diagnostics.Process.Start("chmod", "+x " & Path.Combine(bin, "xdg-open")).WaitForExit()
+        Dim searchPath As String = Environment.GetEnvironmentVariable("PATH")
+        Environment.SetEnvironmentVariable("PATH", bin & ":" & searchPath)
+        Try
+            Start()
+            Click(f.btn_Help)
+            Assert.True(WaitFor(Function() File.Exists(opened) AndAlso File.ReadAllText(opened) <> ""))
+        Finally
+            Environment.SetEnvironmentVariable("PATH", searchPath)
+        End Try
+        Dim folder As String = File.ReadAllText(opened).Trim()
+        Assert.Equal(Path.Combine(Application.StartupPath, "Docs"), folder)
+        Assert.Contains("<h1>NordaTia</h1>", File.ReadAllText(Path.Combine(folder, "Help.html")))
+        Assert.False(f.IsDisposed)
     End Sub
 
 End Class

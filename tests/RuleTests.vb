@@ -14,18 +14,19 @@ Public Class RuleTests
     End Sub
 
     <Fact>
-    Public Sub A_program_error_is_reported_and_ends_the_run_and_an_ended_program_steps_no_further()
+    Public Sub A_program_error_ends_the_run_a_loaded_program_steps_anew_and_an_ended_one_no_further()
         StartPage("Turbo=True;Program=" & Program("error.xml"))
         Click(f.chk_Run)
         Assert.True(WaitFor(Function() f.chk_Run.Text = "RUN" AndAlso Output().Contains("Time = ")))
         Assert.Matches("^ERROR: .+\nend_of_program\nTime = ", Output())
 
         Load_Program(Program("count.xml"))
-        Click(f.chk_Break)
         ReceivedText = ""
         ReceivedTextChanged = True
         WaitFor(Function() Output() = "")
-        For n As Integer = 1 To 12
+        Click(f.chk_Step)
+        Assert.True(WaitFor(Function() Js("workspace.getTopBlocks()[0].pathObject.svgRoot.classList.contains('blocklyHighlighted')") = "true"))
+        For n As Integer = 2 To 12
             Click(f.chk_Step)
         Next
         Assert.True(WaitFor(Function() Output().Contains("end_of_program")))

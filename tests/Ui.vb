@@ -66,7 +66,7 @@ Public MustInherit Class Ui
     ' xdotool on the screen point (x, y) of control c; "wait" runs it to its end.
     Protected Shared Sub Xdo(c As Control, x As Integer, y As Integer, actions As String, Optional wait As Boolean = True)
         Dim p As Point = c.PointToScreen(New Point(x, y))
-        Dim run As Process = Process.Start(New ProcessStartInfo("xdotool", "mousemove " & p.X & " " & p.Y & " " & actions) With {.UseShellExecute = False})
+        Dim run As System.Diagnostics.Process = System.Diagnostics.Process.Start(New ProcessStartInfo("xdotool", "mousemove " & p.X & " " & p.Y & " " & actions) With {.UseShellExecute = False})
         If wait Then run.WaitForExit()
     End Sub
 
