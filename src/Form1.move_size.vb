@@ -85,8 +85,9 @@ Partial Public Class Form1
         If Gb.Width <= 0 Or Gb.Height <= 0 Then Exit Sub
         Dim White As Color = Color.FromArgb(60, Color.White)
         Dim Black As Color = Color.FromArgb(40, Color.Black)
-        Dim LinearBrush = New Drawing2D.LinearGradientBrush(Rec, White, Black, Drawing2D.LinearGradientMode.Vertical)
-        e.Graphics.FillRectangle(LinearBrush, Rec)
+        Using LinearBrush = New Drawing2D.LinearGradientBrush(Rec, White, Black, Drawing2D.LinearGradientMode.Vertical)
+            e.Graphics.FillRectangle(LinearBrush, Rec)
+        End Using
     End Sub
 
     ' ========================================================================================================================

@@ -238,6 +238,8 @@ Public Class Form1
             ' Turbo runs the whole program inside the script. Normal is paced by Timer2, whose
             ' first tick comes after its 100 ms interval, so the measured time includes that wait.
             If (rb_Turbo.Checked) Then
+                ' No paced loop runs in Turbo, so StopRunning finalizes the run itself.
+                BreakRunningLoop = True
                 StartRunningTime()
                 ExecuteScriptFunction("runTurbo()")
             Else

@@ -57,10 +57,14 @@ Public Class JobTests
 
     <Fact>
     Public Sub Run_in_Turbo_runs_the_whole_program_at_once()
-        StartPage("Turbo=True;Program=" & Program("count.xml"))
-        Click(f.chk_Run)
-        Assert.True(WaitFor(Function() f.chk_Run.Text = "RUN" AndAlso Output().Contains("Time = ")))
-        Assert.Matches("^1\n2\n3\nend_of_program\nTime = \d+mS\n$", Output())
+        ' The first run is clicked before the page is up: it runs when the page comes and ends as the next one does.
+        Start("Turbo=True;Program=" & Program("count.xml"))
+        Assert.Null(f.WV2.CoreWebView2)
+        For run As Integer = 1 To 2
+            Click(f.chk_Run)
+            Assert.True(WaitFor(Function() f.chk_Run.Text = "RUN" AndAlso Output().Contains("Time = ")))
+            Assert.Matches("^1\n2\n3\nend_of_program\nTime = \d+mS\n$", Output())
+        Next
     End Sub
 
     <Fact>
