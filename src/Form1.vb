@@ -15,7 +15,7 @@ Public Class Form1
     Private ReadOnly WM_POINTERUP As Integer = &H247
 
     ' ========================================================================================================================
-    '   APPENDIX A1 - Form, Menu and various interface events
+    '   Form, Menu and various interface events
     ' ========================================================================================================================
 
 
