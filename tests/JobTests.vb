@@ -1,4 +1,4 @@
-' One test a job of ../shared/JOBS.md, through Form1 as the program creates it and its real page in Chromium.
+' One test for each job a user does, through Form1 as the program creates it and its real page in Chromium.
 Public Class JobTests
     Inherits Ui
 
